@@ -81,8 +81,8 @@ Partial Public Class Form1
         TextRU1Return.Text = ""
         TextRU2Return.Text = ""
 
-        SIMPeriodType = My.Settings.SIMRefFrame
-        SIMPeriodDivider = My.Settings.SIMRefPeriod
+        SIMPeriodType = My.Settings.SIMPeriodType
+        SIMPeriodDivider = My.Settings.SIMPeriodDivider
         My.Settings.Save()
         ' SelectedIndex is the stored period value minus 2, so the list must hold the periods in
         ' SimConnect enum order starting at VISUAL_FRAME (2); a stored SIM_FRAME (3) selects the

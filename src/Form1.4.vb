@@ -8,7 +8,7 @@ Partial Public Class Form1
     Private Sub simconnect_OnRecvSimobjectData(sender As SimConnect, data As SIMCONNECT_RECV_SIMOBJECT_DATA)
         Dim thisTime As Long
         Select Case CType(data.dwRequestID, DATA_REQUESTS)
-            Case DATA_REQUESTS.REQUEST_FORSF20
+            Case DATA_REQUESTS.REQUEST_1
                 ' The first element of the data is cast to the structure registered for this
                 ' request ID. Any other request falls through to the status message.
                 Dim loGP As Struct1 = CType(data.dwData(0), Struct1)
