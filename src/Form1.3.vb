@@ -153,8 +153,8 @@ Partial Public Class Form1
             Catch ex As COMException
                 ' The SimConnect constructor throws COMException when no simulator is running,
                 ' which leaves the session as Nothing so the next click tries again.
-                TextSCStatus.Text = "SIMCONNECT not found"
                 InitDisplayStuff()
+                TextSCStatus.Text = "SIMCONNECT not found"
             End Try
 
         Else
@@ -168,7 +168,7 @@ Partial Public Class Form1
             fsx_simconnect.Dispose()
             fsx_simconnect = Nothing
 
-            ' Both the failed-connect path and the disconnect path end by resetting the display.
+            ' Both the failed-connect path and the disconnect path reset the display.
             InitDisplayStuff()
         End If
 
