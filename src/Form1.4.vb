@@ -381,7 +381,7 @@ Partial Public Class Form1
             ' The last built sentences are broadcast on every tick, whether or not new data
             ' arrived. Until the first position frame, the strings are Nothing, so GetBytes throws
             ' and the empty catch skips the tick.
-            UDPSender.Connect("255.255.255.255", 49002)
+            UDPSender.Connect(My.Settings.ForeFlightAddress, 49002)
             Dim DataSend As Byte() = (System.Text.Encoding.ASCII.GetBytes(gsXGPSData))
             UDPSender.Send(DataSend, DataSend.Length)
             DataSend = (System.Text.Encoding.ASCII.GetBytes(gsXATTData))
