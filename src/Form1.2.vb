@@ -83,6 +83,9 @@ Partial Public Class Form1
 
         SIMPeriodType = My.Settings.SIMPeriodType
         SIMPeriodDivider = My.Settings.SIMPeriodDivider
+        DomainUpDown1.Text = SIMPeriodDivider
+        DomainBrightness.Text = My.Settings.Brightness
+        chkCOMAuto.Checked = My.Settings.COMAuto
         My.Settings.Save()
         ' SelectedIndex is the stored period value minus 2, so the list must hold the periods in
         ' SimConnect enum order starting at VISUAL_FRAME (2); a stored SIM_FRAME (3) selects the
