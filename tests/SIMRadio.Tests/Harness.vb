@@ -1,0 +1,54 @@
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' Starts each test's window from the default settings, with ForeFlight on loopback and the
+' simulator's stand-in reading the test's own copy of stubs/sim.txt.
+Friend Module Harness
+
+    Friend ReadOnly Printed As New StringWriter()
+
+    Friend Function NewSimFile(ParamArray changes As String()) As String
+        Dim lines = File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sim.txt")).ToList()
+        For Each change In changes
+            Dim name = change.Split("="c)(0)
+            lines.RemoveAll(Function(l) l.StartsWith(name & "="))
+            If change.Contains("=") Then lines.Add(change)
+        Next
+        Dim simFile = Path.GetTempFileName()
+        File.WriteAllLines(simFile, lines)
+        Return simFile
+    End Function
+
+    Friend Sub ResetSettings(Optional simFile As String = Nothing)
+        SIMRadio.My.MySettings.Default.Reset()
+        SIMRadio.My.MySettings.Default.ForeFlightAddress = "127.0.0.1"
+        SIMRadio.My.MySettings.Default.Save()
+        Environment.SetEnvironmentVariable("SIMCONNECT_STANDIN", simFile)
+        Console.SetOut(Printed)
+        Printed.GetStringBuilder().Clear()
+    End Sub
+
+    Friend Function NewForm() As SIMRadio.Form1
+        Dim form As New SIMRadio.Form1()
+        form.Show()
+        Application.DoEvents()
+        Return form
+    End Function
+
+    ' Runs the window's messages until the condition holds or five seconds pass.
+    Friend Function WaitFor(condition As Func(Of Boolean), Optional milliseconds As Integer = 5000) As Boolean
+        Dim until = DateTime.Now.AddMilliseconds(milliseconds)
+        Do
+            Application.DoEvents()
+            If condition() Then Return True
+            Thread.Sleep(10)
+        Loop While DateTime.Now < until
+        Return False
+    End Function
+
+    Friend Function Connected(form As SIMRadio.Form1) As Boolean
+        form.btnSCConnect.PerformClick()
+        Return WaitFor(Function() form.TextCOM1A.Text <> "?")
+    End Function
+End Module
