@@ -1,3 +1,4 @@
+Imports System.Diagnostics
 Imports System.Threading
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -52,3 +53,53 @@ Friend Module Harness
         Return WaitFor(Function() form.TextCOM1A.Text <> "?")
     End Function
 End Module
+
+' A panel played through socat: the program opens Port, a pseudo-terminal; the player is socat's
+' standard input and output, and what the program writes arrives here line by line.
+Friend Class Panel
+    Implements IDisposable
+
+    Friend ReadOnly Port As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+    Private ReadOnly player As Process
+    Private ReadOnly lines As New List(Of String)
+
+    Friend Sub New()
+        player = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & Port & " STDIO") With {
+            .UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardOutput = True})
+        AddHandler player.OutputDataReceived, Sub(sender, e)
+                                                  If e.Data Is Nothing Then Return
+                                                  SyncLock lines
+                                                      lines.Add(e.Data)
+                                                  End SyncLock
+                                              End Sub
+        player.BeginOutputReadLine()
+        WaitFor(Function() File.Exists(Port))
+    End Sub
+
+    Friend Sub Says(text As String)
+        player.StandardInput.Write(text)
+        player.StandardInput.Flush()
+    End Sub
+
+    Friend Function Heard() As String()
+        SyncLock lines
+            Return lines.ToArray()
+        End SyncLock
+    End Function
+
+    Friend Function Hears(line As String) As Boolean
+        Return WaitFor(Function() Heard().Contains(line))
+    End Function
+
+    Friend Sub Forget()
+        SyncLock lines
+            lines.Clear()
+        End SyncLock
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        player.Kill()
+        player.WaitForExit()
+        File.Delete(Port)
+    End Sub
+End Class

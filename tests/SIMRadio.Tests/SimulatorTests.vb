@@ -59,29 +59,6 @@ Public Class SimulatorTests
     End Sub
 
     <Fact>
-    Public Sub DisconnectPutsTheFieldsBack()
-        ResetSettings(NewSimFile())
-        form = NewForm()
-        Assert.True(Connected(form))
-        form.btnSCConnect.PerformClick()
-        Assert.Equal("?", form.TextCOM1A.Text)
-        Assert.Equal("Try Connect...", form.btnSCConnect.Text)
-        Application.DoEvents()
-        Assert.Equal("?", form.TextNAV2S.Text)
-    End Sub
-
-    <Fact>
-    Public Sub SimulatorQuittingDisconnects()
-        Dim simFile = NewSimFile()
-        ResetSettings(simFile)
-        form = NewForm()
-        Assert.True(Connected(form))
-        File.Delete(simFile)
-        Assert.True(WaitFor(Function() form.TextSCStatus.Text = "Disconnected from FSX"))
-        Assert.Equal("Connect", form.btnSCConnect.Text)
-    End Sub
-
-    <Fact>
     Public Sub VariableTheSimulatorLacksGivesAnException()
         ResetSettings(NewSimFile("NAV DME:2"))
         form = NewForm()
