@@ -29,6 +29,7 @@ Public Class WindowTests
         ResetSettings()
         form = NewForm()
         form.chkOpenMinimized.Checked = True
+        ' The box saves its choice only through the application framework's save at exit.
         SIMRadio.My.MySettings.Default.Save()
         form.Close()
         form = NewForm()
