@@ -5,10 +5,12 @@
  *   ioctl for device": the modem-line ioctls (TIOCMGET, TIOCMSET, TIOCMBIS, TIOCMBIC) succeed, with
  *   no line set;
  * - SerialPort.ReadExisting with nothing waiting reads no bytes after a poll with no time limit,
- *   which waits for good where the real port returns at once: that poll returns at once. */
+ *   which waits for good where the real port returns at once: that poll, on a pseudo-terminal
+ *   opened non-blocking as SerialPort opens it, returns at once. */
 #define _GNU_SOURCE
 #include <dlfcn.h>
 #include <errno.h>
+#include <fcntl.h>
 #include <poll.h>
 #include <stdarg.h>
 #include <sys/ioctl.h>
@@ -54,7 +56,7 @@ int poll(struct pollfd *fds, nfds_t nfds, int timeout)
     if (!real_poll)
         real_poll = (int (*)(struct pollfd *, nfds_t, int))dlsym(RTLD_NEXT, "poll");
     if (nfds == 1 && fds[0].events == POLLIN && timeout < 0 && is_pty(fds[0].fd) &&
-        ioctl(fds[0].fd, FIONREAD, &waiting) == 0 && waiting == 0) {
+        (fcntl(fds[0].fd, F_GETFL) & O_NONBLOCK) && ioctl(fds[0].fd, FIONREAD, &waiting) == 0 && waiting == 0) {
         fds[0].revents = POLLIN;
         return 1;
     }
