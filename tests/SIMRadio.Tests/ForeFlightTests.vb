@@ -3,13 +3,12 @@ Imports System.Net.Sockets
 Imports System.Text
 
 Public Class ForeFlightTests
-    Implements IDisposable
+    Inherits WindowTest
 
-    Private form As SIMRadio.Form1
     Private ReadOnly listener As New UdpClient(New IPEndPoint(IPAddress.Loopback, 49002))
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If form IsNot Nothing Then form.Close()
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
         listener.Close()
     End Sub
 

@@ -54,6 +54,17 @@ Friend Module Harness
     End Function
 End Module
 
+' A test of the window: whatever window it left open is closed after it.
+Public MustInherit Class WindowTest
+    Implements IDisposable
+
+    Protected form As SIMRadio.Form1
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        If form IsNot Nothing Then form.Close()
+    End Sub
+End Class
+
 ' A panel played through socat: the program opens Port, a pseudo-terminal; the player is socat's
 ' standard input and output, and what the program writes arrives here line by line.
 Friend Class Panel

@@ -1,13 +1,12 @@
 Imports System.Drawing
 
 Public Class PanelTests
-    Implements IDisposable
+    Inherits WindowTest
 
-    Private form As SIMRadio.Form1
     Private ReadOnly panel1 As New Panel(), panel2 As New Panel()
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If form IsNot Nothing Then form.Close()
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
         panel1.Dispose()
         panel2.Dispose()
     End Sub

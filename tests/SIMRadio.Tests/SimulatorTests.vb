@@ -1,11 +1,5 @@
 Public Class SimulatorTests
-    Implements IDisposable
-
-    Private form As SIMRadio.Form1
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If form IsNot Nothing Then form.Close()
-    End Sub
+    Inherits WindowTest
 
     <Fact>
     Public Sub StartShowsEveryFieldUnknown()

@@ -2,13 +2,7 @@ Imports System.Diagnostics
 Imports System.Reflection
 
 Public Class WindowTests
-    Implements IDisposable
-
-    Private form As SIMRadio.Form1
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        If form IsNot Nothing Then form.Close()
-    End Sub
+    Inherits WindowTest
 
     <Fact>
     Public Sub MinimizeHidesBehindTheTrayIconAndExitCloses()
