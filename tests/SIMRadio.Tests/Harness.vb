@@ -9,15 +9,11 @@ Friend Module Harness
 
     Friend ReadOnly Printed As New StringWriter()
 
-    Friend Function NewSimFile(ParamArray changes As String()) As String
-        Dim lines = File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sim.txt")).ToList()
-        For Each change In changes
-            Dim name = change.Split("="c)(0)
-            lines.RemoveAll(Function(l) l.StartsWith(name & "="))
-            If change.Contains("=") Then lines.Add(change)
-        Next
+    ' A copy of stubs/sim.txt, less the variable leftOut if one is named.
+    Friend Function NewSimFile(Optional leftOut As String = Nothing) As String
+        Dim lines = File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sim.txt"))
         Dim simFile = Path.GetTempFileName()
-        File.WriteAllLines(simFile, lines)
+        File.WriteAllLines(simFile, lines.Where(Function(l) Not l.StartsWith(leftOut & "=")))
         Return simFile
     End Function
 
