@@ -368,6 +368,7 @@ Partial Public Class Form1
             FormMinimizeTimer.Enabled = False
             Me.WindowState = FormWindowState.Minimized
             Me.Visible = False
+            Me.NotifyIcon1.Visible = True
         End If
     End Sub
 

@@ -9,11 +9,7 @@ Public Class WindowTests
         ResetSettings()
         form = NewForm()
         form.WindowState = FormWindowState.Minimized
-        Assert.True(WaitFor(Function() Not form.Visible AndAlso form.NotifyIcon1.Visible))
-        GetType(NotifyIcon).GetMethod("OnMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).
-            Invoke(form.NotifyIcon1, {New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)})
-        ' Under Mono, showing the minimized window raises Resize again and hides it: only the state is checked.
-        Assert.True(WaitFor(Function() form.WindowState = FormWindowState.Normal))
+        HiddenBehindTheTrayIconComesBack()
         form.ExitToolStripMenuItem.PerformClick()
         Assert.True(WaitFor(Function() form.IsDisposed))
     End Sub
@@ -29,6 +25,15 @@ Public Class WindowTests
         form = NewForm()
         Assert.True(form.Visible)
         Assert.True(WaitFor(Function() Not form.Visible, 4000))
+        HiddenBehindTheTrayIconComesBack()
+    End Sub
+
+    Private Sub HiddenBehindTheTrayIconComesBack()
+        Assert.True(WaitFor(Function() Not form.Visible AndAlso form.NotifyIcon1.Visible))
+        GetType(NotifyIcon).GetMethod("OnMouseDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).
+            Invoke(form.NotifyIcon1, {New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)})
+        ' Under Mono, showing the minimized window raises Resize again and hides it: only the state is checked.
+        Assert.True(WaitFor(Function() form.WindowState = FormWindowState.Normal))
     End Sub
 
     <Fact>
