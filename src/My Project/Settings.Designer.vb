@@ -17,6 +17,14 @@ Namespace My
             End If
         End Sub
 
+        ' Mono saves a setting left at its default as an empty value; setting each to its own value saves the real one.
+        Public Overrides Sub Save()
+            For Each p As Global.System.Configuration.SettingsProperty In Properties
+                Me(p.Name) = Me(p.Name)
+            Next
+            MyBase.Save()
+        End Sub
+
         Public Shared ReadOnly Property [Default]() As MySettings
             Get
                 If Not addedHandler Then
