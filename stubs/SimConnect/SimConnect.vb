@@ -64,7 +64,7 @@ Namespace Microsoft.FlightSimulator.SimConnect
         Private ReadOnly eventNames As New Dictionary(Of [Enum], String)
         Private ReadOnly definitions As New Dictionary(Of [Enum], List(Of KeyValuePair(Of String, SIMCONNECT_DATATYPE)))
         Private ReadOnly structTypes As New Dictionary(Of [Enum], Type)
-        Private ReadOnly requests As New Dictionary(Of [Enum], [Enum])
+        Private ReadOnly requests As New Dictionary(Of [Enum], Request)
         Private ReadOnly reported As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
 
         ''' <summary>
@@ -93,7 +93,7 @@ Namespace Microsoft.FlightSimulator.SimConnect
         ''' <summary>
         ''' Raises OnRecvOpen once first; OnRecvQuit once when the file is gone; else OnRecvException
         ''' once for each defined variable that the file does not name, and OnRecvSimobjectData for
-        ''' each request with a new structure that holds the file's values now.
+        ''' each request that is due with a new structure that holds the file's values now.
         ''' </summary>
         Public Sub ReceiveMessage()
             If Not opened Then
@@ -117,10 +117,11 @@ Namespace Microsoft.FlightSimulator.SimConnect
                 Next
             Next
             For Each request In requests.ToArray()
+                If Not request.Value.Due() Then Continue For
                 ' Held as ValueType, not Object, so that Visual Basic does not copy the box that the fields are set in.
-                Dim data = CType(Activator.CreateInstance(structTypes(request.Value)), ValueType)
+                Dim data = CType(Activator.CreateInstance(structTypes(request.Value.DefineID)), ValueType)
                 Dim fields = data.GetType().GetFields().OrderBy(Function(f) f.MetadataToken).ToArray()
-                Dim datums = definitions(request.Value)
+                Dim datums = definitions(request.Value.DefineID)
                 For i = 0 To datums.Count - 1
                     Dim value As String = Nothing
                     If Not vars.TryGetValue(datums(i).Key, value) Then Continue For
@@ -160,8 +161,33 @@ Namespace Microsoft.FlightSimulator.SimConnect
         End Sub
 
         Public Sub RequestDataOnSimObject(RequestID As [Enum], DefineID As [Enum], ObjectID As UInteger, Period As SIMCONNECT_PERIOD, Flags As SIMCONNECT_DATA_REQUEST_FLAG, origin As UInteger, interval As UInteger, limit As UInteger)
-            requests(RequestID) = DefineID
+            requests(RequestID) = New Request With {.DefineID = DefineID, .Period = Period, .Interval = interval}
         End Sub
+
+        ' A data request. A period passes on each message for the frame periods and once a second for
+        ' SECOND; after a send, Interval periods are left out. ONCE sends a single time, NEVER not at all.
+        Private Class Request
+            Public DefineID As [Enum]
+            Public Period As SIMCONNECT_PERIOD
+            Public Interval, Skipped As UInteger
+            Public Sent As Boolean
+            Public LastSecond As DateTime
+
+            Public Function Due() As Boolean
+                If Period = SIMCONNECT_PERIOD.NEVER OrElse (Period = SIMCONNECT_PERIOD.ONCE AndAlso Sent) Then Return False
+                If Period = SIMCONNECT_PERIOD.SECOND Then
+                    If DateTime.Now < LastSecond.AddSeconds(1) Then Return False
+                    LastSecond = DateTime.Now
+                End If
+                If Sent AndAlso Skipped < Interval Then
+                    Skipped += 1UI
+                    Return False
+                End If
+                Sent = True
+                Skipped = 0
+                Return True
+            End Function
+        End Class
 
         ''' <summary>
         ''' Prints the simulator event mapped to EventID and the data in hexadecimal.
