@@ -62,13 +62,17 @@ Partial Public Class Form1
 
         NotifyIcon1.Text = "SIMRadio"
 
+        ' Read before the box below connects, so that a connect at start uses the saved choice.
+        SIMPeriodType = My.Settings.SIMPeriodType
+        SIMPeriodDivider = My.Settings.SIMPeriodDivider
         chkSCConnectAuto.Checked = My.Settings.AutoConnect
         My.Settings.Save()
         GPSTimer.Interval = 500
         ConnectFSXTimer.Interval = 1000
-        ' Try once right away; the timer then retries every second until connected.
+        ' Try once right away, unless the box's handler has connected already; the timer then
+        ' retries every second until connected.
         If chkSCConnectAuto.Checked Then        ' See if we were auto connecting to FSX
-            ConnectSimConnect()
+            If (fsx_simconnect Is Nothing) Then ConnectSimConnect()
             ConnectFSXTimer.Enabled = True
         Else
             ConnectFSXTimer.Enabled = False
@@ -81,8 +85,6 @@ Partial Public Class Form1
         TextRU1Return.Text = ""
         TextRU2Return.Text = ""
 
-        SIMPeriodType = My.Settings.SIMPeriodType
-        SIMPeriodDivider = My.Settings.SIMPeriodDivider
         DomainUpDown1.Text = SIMPeriodDivider
         DomainBrightness.Text = My.Settings.Brightness
         chkCOMAuto.Checked = My.Settings.COMAuto

@@ -76,13 +76,20 @@ Public Class SimulatorTests
 
     <Fact>
     Public Sub UpdateTypeComesBackInANewWindow()
-        ResetSettings()
+        Dim simFile = NewSimFile()
+        ResetSettings(simFile)
         form = NewForm()
         Assert.Equal("SIM_FRAME", form.cmbUpdateType.Text)
         form.cmbUpdateType.SelectedIndex = 2
         form.Close()
+        SIMRadio.My.MySettings.Default.SIMPeriodDivider = 100
+        SIMRadio.My.MySettings.Default.AutoConnect = True
         form = NewForm()
         Assert.Equal("PER_SECOND", form.cmbUpdateType.Text)
+        ' The connect at start asks for the saved period and interval: no second send comes soon.
+        Assert.True(WaitFor(Function() form.TextCOM1A.Text = "118.50"))
+        File.AppendAllText(simFile, "COM ACTIVE FREQUENCY:1=119.1" & vbLf)
+        Assert.False(WaitFor(Function() form.TextCOM1A.Text <> "118.50", 1500))
     End Sub
 
     <Fact>
