@@ -53,7 +53,7 @@ Partial Public Class Form1
             ' Append mode creates the log file if it is missing. The listener stays attached for
             ' the life of the process.
             Dim fs = New FileStream(My.Settings.LogFile, FileMode.Append)
-            Dim sw = New StreamWriter(fs)
+            Dim sw = New StreamWriter(fs) With {.AutoFlush = True}
             Dim tr = New TextWriterTraceListener(sw)
             Debug.Listeners.Add(tr)
         End If
