@@ -141,21 +141,25 @@ Partial Public Class Form1
         Dim i, iTimesCMD, iRightmostCMD, iCurCMD As Int32
         iRightmostCMD = 0
         iCurCMD = 0
-        ' Every CR counts as one command, but iRightmostCMD keeps the position of the first CR
-        ' only. For example, "A02" CR "A02" CR "A02" CR gives iCurCMD = 3 and iRightmostCMD = 4.
+        ' iCurCMD counts the first command and its repeats right after it, iRightmostCMD keeps the
+        ' position of the first CR. For example, "A02" CR "A02" CR "A02" CR gives iCurCMD = 3 and
+        ' iRightmostCMD = 4; a different command ends the count.
         For i = 1 To Len(sIn)
             If Asc(Mid(sIn, i, 1)) = 13 Then 'counts how many CMD are in sIn and also location of 1st
-                iCurCMD += 1
                 If iRightmostCMD = 0 Then iRightmostCMD = i
+                If Mid(sIn, i - iRightmostCMD + 1, iRightmostCMD) <> Mid(sIn, 1, iRightmostCMD) Then Exit For
+                iCurCMD += 1
             End If
         Next
         If iRightmostCMD > 0 And Not fsx_simconnect Is Nothing Then
-            ' Only the text before the first CR is matched. It is repeated once per CR, so the
+            ' The commands after the first one and its repeats are sent by the call at the end.
+            Dim sRest As String = Mid(sIn, iCurCMD * iRightmostCMD + 1)
+            ' Only the text before the first CR is matched. It is repeated once per count, so the
             ' example above sends three COM whole-MHz increments in one call.
             sIn = Mid(sIn, 1, iRightmostCMD - 1) 'Trim off the last CMD as otherwise multiples will duplicate
             Select Case sIn
                 ' The ident toggles fire once per call whatever iCurCMD is, so a repeated P1 in
-                ' one buffer does not flip the ident back.
+                ' a row does not flip the ident back.
                 Case "P1"
                     If iWhichFSXCN = 1 Then
                         fsx_simconnect.TransmitClientEvent(0, EVENT_ID.KEY_RADIO_VOR1_IDENT_TOGGLE, 0, hSimconnect.group1, SIMCONNECT_EVENT_FLAG.GROUPID_IS_PRIORITY)
@@ -283,6 +287,7 @@ Partial Public Class Form1
                         fsx_simconnect.TransmitClientEvent(0, EVENT_ID.KEY_XPNDR_1_DEC, 0, hSimconnect.group1, SIMCONNECT_EVENT_FLAG.GROUPID_IS_PRIORITY)
                     Next
             End Select
+            SendCommandstoFSX(iWhichFSXCN, sRest)
 
         End If
     End Sub

@@ -63,8 +63,8 @@ Public Class PanelTests
     <Fact>
     Public Sub PanelCommandsBecomeEventsOfItsConsole()
         StartWithPanels()
-        panel1.Says("A02" & vbCr & "A02" & vbCr)
-        Assert.True(WaitFor(Function() Printed("COM_RADIO_WHOLE_INC 0") = 2))
+        panel1.Says("A02" & vbCr & "A02" & vbCr & "A04" & vbCr)
+        Assert.True(WaitFor(Function() Printed("COM_RADIO_WHOLE_INC 0") = 2 AndAlso Printed("COM_RADIO_FRACT_INC 0") = 1))
         panel1.Says("P1" & vbCr)
         panel2.Says("A02" & vbCr)
         Assert.True(WaitFor(Function() Printed("COM2_RADIO_WHOLE_INC 0") = 1 AndAlso Printed("RADIO_VOR1_IDENT_TOGGLE 0") = 1))
