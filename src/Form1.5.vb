@@ -392,12 +392,14 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        ' A bad port name is swallowed here. The following Open then fails, and its message is
-        ' shown in TextRU1Return.
+        ' A port name that the port refuses is shown in TextRU1Return, and nothing is opened.
         Try
             SerialPortRU1.DtrEnable = True
             SerialPortRU1.PortName = sPort
-        Catch
+        Catch ex As Exception
+            TextRU1Return.Text = ex.Message
+            gbCOM1Error = True
+            Exit Sub
         End Try
 
         Try
@@ -431,7 +433,10 @@ Partial Public Class Form1
         Try
             SerialPortRU2.DtrEnable = True
             SerialPortRU2.PortName = sPort
-        Catch
+        Catch ex As Exception
+            TextRU2Return.Text = ex.Message
+            gbCOM2Error = True
+            Exit Sub
         End Try
 
         Try
