@@ -392,18 +392,16 @@ Partial Public Class Form1
             Exit Sub
         End If
 
-        ' A port name that the port refuses is shown in TextRU1Return, and nothing is opened.
         Try
             SerialPortRU1.DtrEnable = True
-            SerialPortRU1.PortName = sPort
-        Catch ex As Exception
-            TextRU1Return.Text = ex.Message
-            gbCOM1Error = True
-            Exit Sub
+        Catch
         End Try
 
+        ' A port name that the port refuses fails as Open does: its message is shown in
+        ' TextRU1Return and nothing is opened.
         Try
             Resets1Previous()
+            SerialPortRU1.PortName = sPort
             SerialPortRU1.Open()
             SerialPortRU1.DtrEnable = True
             btnCOMDisc.Visible = True
@@ -432,15 +430,12 @@ Partial Public Class Form1
 
         Try
             SerialPortRU2.DtrEnable = True
-            SerialPortRU2.PortName = sPort
-        Catch ex As Exception
-            TextRU2Return.Text = ex.Message
-            gbCOM2Error = True
-            Exit Sub
+        Catch
         End Try
 
         Try
             Resets1Previous()
+            SerialPortRU2.PortName = sPort
             SerialPortRU2.Open()
             SerialPortRU2.DtrEnable = True
             btnCOMDisc.Visible = True
