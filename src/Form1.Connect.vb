@@ -14,7 +14,7 @@ Partial Public Class Form1
             Try
                 ' SimConnect posts its notifications to this form's window as message 1026, so the
                 ' form's handle must already exist.
-                fsx_simconnect = New Microsoft.FlightSimulator.SimConnect.SimConnect("SIMRadio", Me.Handle, 1026, Nothing, 0)
+                fsx_simconnect = New Microsoft.FlightSimulator.SimConnect.SimConnect("SIMRadio", Me.Handle, WM_USER_SIMCONNECT, Nothing, 0)
 
                 ' Listen to connect and quit msgs
                 AddHandler fsx_simconnect.OnRecvOpen, AddressOf simconnect_OnRecvOpen

@@ -92,7 +92,7 @@ Partial Public Class Form1
         ' SelectedIndex is the stored period value minus 2, so the list must hold the periods in
         ' SimConnect enum order starting at VISUAL_FRAME (2); a stored SIM_FRAME (3) selects the
         ' second item.
-        cmbUpdateType.SelectedIndex = SIMPeriodType - 2
+        cmbUpdateType.SelectedIndex = SIMPeriodType - SIMCONNECT_PERIOD.VISUAL_FRAME
 
         MapRUtoCN()
         cmbCOM1st.Text = My.Settings.COM1stName
