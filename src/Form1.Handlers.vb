@@ -6,7 +6,6 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub simconnect_OnRecvSimobjectData(sender As SimConnect, data As SIMCONNECT_RECV_SIMOBJECT_DATA)
-        Dim thisTime As Long
         Select Case CType(data.dwRequestID, DATA_REQUESTS)
             Case DATA_REQUESTS.REQUEST_1
                 ' The first element of the data is cast to the structure registered for this
@@ -82,8 +81,6 @@ Partial Public Class Form1
                 TextXPonder.Text = xponder
                 titleout = loGP.Titlex
                 TextBoxInfo.Text = titleout
-
-                thisTime = DateTime.UtcNow.Subtract(time19700101).TotalMilliseconds
 
                 ' Only values that changed since the last send go to a panel. The check uses the
                 ' raw simulator number, not the formatted string. A DME change too small to alter
@@ -164,9 +161,6 @@ Partial Public Class Form1
                 Exit Select
             Case DATA_REQUESTS.REQUEST_GPS
                 Dim loGP As GPSStruct = CType(data.dwData(0), GPSStruct)
-
-                Dim loTime As Long
-                loTime = DateTime.UtcNow.Subtract(time19700101).TotalMilliseconds
 
                 TextPlaneLongitude.Text = String.Format("{0:0.000}", loGP.PlaneLongitude)
                 TextPlaneLatitude.Text = String.Format("{0:0.000}", loGP.PlaneLatitude)
@@ -383,9 +377,9 @@ Partial Public Class Form1
             ' arrived. Until the first position frame, the strings are Nothing, so GetBytes throws
             ' and the empty catch skips the tick.
             UDPSender.Connect(My.Settings.ForeFlightAddress, 49002)
-            Dim DataSend As Byte() = (System.Text.Encoding.ASCII.GetBytes(gsXGPSData))
+            Dim DataSend As Byte() = System.Text.Encoding.ASCII.GetBytes(gsXGPSData)
             UDPSender.Send(DataSend, DataSend.Length)
-            DataSend = (System.Text.Encoding.ASCII.GetBytes(gsXATTData))
+            DataSend = System.Text.Encoding.ASCII.GetBytes(gsXATTData)
             UDPSender.Send(DataSend, DataSend.Length)
         Catch excSend As Exception
         End Try
@@ -418,7 +412,7 @@ Partial Public Class Form1
         If SerialPortRU1.IsOpen Then
             ' ReadExisting returns whatever bytes have arrived so far. A message can arrive split
             ' over two ticks, and the handshake text is matched only within a single read.
-            gsSer1Indata = SerialPortRU1.ReadExisting().ToString
+            gsSer1Indata = SerialPortRU1.ReadExisting()
             If gbRU1IsReady = False Then
                 ' This counts ticks spent waiting for the handshake. It restarts at 0 once the
                 ' handshake is seen.
@@ -443,7 +437,7 @@ Partial Public Class Form1
         End If
         '------------------------------------------------------- second ROTARY UNIT ---------------------------------------------------------------------------------------------------
         If SerialPortRU2.IsOpen Then
-            gsSer2Indata = SerialPortRU2.ReadExisting().ToString
+            gsSer2Indata = SerialPortRU2.ReadExisting()
             If gbRU2IsReady = False Then
                 giRU2WaitforReady = giRU2WaitforReady + 1
             End If

@@ -138,7 +138,7 @@ Partial Public Class Form1
     Private Sub SendCommandstoFSX(ByVal iWhichFSXCN As Int32, ByVal sIn As String)
         If iWhichFSXCN <> 1 And iWhichFSXCN <> 2 Then Exit Sub
 
-        Dim i, iTimesCMD, iRightmostCMD, iCurCMD As Int32
+        Dim i, iRightmostCMD, iCurCMD As Int32
         iRightmostCMD = 0
         iCurCMD = 0
         ' iCurCMD counts the first command and its repeats right after it, iRightmostCMD keeps the
@@ -304,7 +304,7 @@ Partial Public Class Form1
     ''' typed text.
     ''' </summary>
     Private Sub GetAvailableCOMPorts()
-        Dim sPort, sPort1, sPort2 As String
+        Dim sPort As String
         cmbCOM1st.Items.Clear()
         cmbCOM2nd.Items.Clear()
         cmbCOM1st.Text = ""
