@@ -157,8 +157,6 @@ Partial Public Class Form1
                     s1Previous.CircuitAvionicsOn = loGP.CircuitAvionicsOn
                 End If
 
-
-                Exit Select
             Case DATA_REQUESTS.REQUEST_GPS
                 Dim loGP As GPSStruct = CType(data.dwData(0), GPSStruct)
 
@@ -181,12 +179,10 @@ Partial Public Class Form1
 
                 gsXATTData = "XATTFSXGPS," & TextPlaneHeadingTrue.Text & "," & TextPlanePitch.Text & "," & TextPlaneBank.Text
 
-                Exit Select
             Case Else
                 ' A request ID not handled above is reported in the status box and ignored.
                 TextSCStatus.Text = "Unknown request ID: " +
                     Convert.ToString(data.dwRequestID)
-                Exit Select
         End Select
     End Sub
 
