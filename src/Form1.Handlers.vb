@@ -215,7 +215,7 @@ Partial Public Class Form1
     ''' Errors such as a closed port or a timeout are swallowed, so callers never learn whether a
     ''' write failed.
     ''' </summary>
-    Private Function mySerialWriteLine(ByVal iPort As Int32, ByVal sData As String)
+    Private Sub mySerialWriteLine(ByVal iPort As Int32, ByVal sData As String)
         On Error Resume Next
         If iPort = 1 Then
             SerialPortRU1.WriteLine(sData)
@@ -223,7 +223,7 @@ Partial Public Class Form1
         If iPort = 2 Then
             SerialPortRU2.WriteLine(sData)
         End If
-    End Function
+    End Sub
     '=========================================================================================================================================================================
     '=========================================================================================================================================================================
     ' Common Routines
