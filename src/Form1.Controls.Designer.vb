@@ -80,5 +80,5 @@ Partial Class Form1
     Friend WithEvents Button6 As System.Windows.Forms.Button
     Friend WithEvents Button7 As System.Windows.Forms.Button
     Friend WithEvents cmbUpdateType As System.Windows.Forms.ComboBox
-    Friend WithEvents DomainUpDown1 As System.Windows.Forms.DomainUpDown
+    Friend WithEvents DomainPeriodDivider As System.Windows.Forms.DomainUpDown
 End Class

@@ -87,7 +87,7 @@ Partial Class Form1
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.RefreshDataTimer = New System.Windows.Forms.Timer(Me.components)
         Me.cmbUpdateType = New System.Windows.Forms.ComboBox()
-        Me.DomainUpDown1 = New System.Windows.Forms.DomainUpDown()
+        Me.DomainPeriodDivider = New System.Windows.Forms.DomainUpDown()
         Me.DomainBrightness = New System.Windows.Forms.DomainUpDown()
         Me.cmbCOM1st = New System.Windows.Forms.ComboBox()
         Me.cmbCOM2nd = New System.Windows.Forms.ComboBox()
@@ -893,34 +893,34 @@ Partial Class Form1
         Me.cmbUpdateType.Size = New System.Drawing.Size(102, 21)
         Me.cmbUpdateType.TabIndex = 87
         '
-        'DomainUpDown1
+        'DomainPeriodDivider
         '
-        Me.DomainUpDown1.Items.Add("100")
-        Me.DomainUpDown1.Items.Add("90")
-        Me.DomainUpDown1.Items.Add("80")
-        Me.DomainUpDown1.Items.Add("70")
-        Me.DomainUpDown1.Items.Add("60")
-        Me.DomainUpDown1.Items.Add("50")
-        Me.DomainUpDown1.Items.Add("40")
-        Me.DomainUpDown1.Items.Add("30")
-        Me.DomainUpDown1.Items.Add("20")
-        Me.DomainUpDown1.Items.Add("15")
-        Me.DomainUpDown1.Items.Add("10")
-        Me.DomainUpDown1.Items.Add("9")
-        Me.DomainUpDown1.Items.Add("8")
-        Me.DomainUpDown1.Items.Add("7")
-        Me.DomainUpDown1.Items.Add("6")
-        Me.DomainUpDown1.Items.Add("5")
-        Me.DomainUpDown1.Items.Add("4")
-        Me.DomainUpDown1.Items.Add("3")
-        Me.DomainUpDown1.Items.Add("2")
-        Me.DomainUpDown1.Items.Add("1")
-        Me.DomainUpDown1.Items.Add("0")
-        Me.DomainUpDown1.Location = New System.Drawing.Point(114, 78)
-        Me.DomainUpDown1.Name = "DomainUpDown1"
-        Me.DomainUpDown1.Size = New System.Drawing.Size(48, 20)
-        Me.DomainUpDown1.TabIndex = 88
-        Me.DomainUpDown1.Text = "0"
+        Me.DomainPeriodDivider.Items.Add("100")
+        Me.DomainPeriodDivider.Items.Add("90")
+        Me.DomainPeriodDivider.Items.Add("80")
+        Me.DomainPeriodDivider.Items.Add("70")
+        Me.DomainPeriodDivider.Items.Add("60")
+        Me.DomainPeriodDivider.Items.Add("50")
+        Me.DomainPeriodDivider.Items.Add("40")
+        Me.DomainPeriodDivider.Items.Add("30")
+        Me.DomainPeriodDivider.Items.Add("20")
+        Me.DomainPeriodDivider.Items.Add("15")
+        Me.DomainPeriodDivider.Items.Add("10")
+        Me.DomainPeriodDivider.Items.Add("9")
+        Me.DomainPeriodDivider.Items.Add("8")
+        Me.DomainPeriodDivider.Items.Add("7")
+        Me.DomainPeriodDivider.Items.Add("6")
+        Me.DomainPeriodDivider.Items.Add("5")
+        Me.DomainPeriodDivider.Items.Add("4")
+        Me.DomainPeriodDivider.Items.Add("3")
+        Me.DomainPeriodDivider.Items.Add("2")
+        Me.DomainPeriodDivider.Items.Add("1")
+        Me.DomainPeriodDivider.Items.Add("0")
+        Me.DomainPeriodDivider.Location = New System.Drawing.Point(114, 78)
+        Me.DomainPeriodDivider.Name = "DomainPeriodDivider"
+        Me.DomainPeriodDivider.Size = New System.Drawing.Size(48, 20)
+        Me.DomainPeriodDivider.TabIndex = 88
+        Me.DomainPeriodDivider.Text = "0"
         '
         'DomainBrightness
         '
@@ -1071,7 +1071,7 @@ Partial Class Form1
         Me.Controls.Add(Me.cmbCOM2nd)
         Me.Controls.Add(Me.cmbCOM1st)
         Me.Controls.Add(Me.DomainBrightness)
-        Me.Controls.Add(Me.DomainUpDown1)
+        Me.Controls.Add(Me.DomainPeriodDivider)
         Me.Controls.Add(Me.cmbUpdateType)
         Me.Controls.Add(Me.Panel2)
         Me.Controls.Add(Me.Panel1)

@@ -46,7 +46,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Form1_Load1(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Milliseconds since 1970-01-01 UTC, truncated to a Long.
         gStartMillis = DateTime.UtcNow.Subtract(time19700101).TotalMilliseconds                     ' Initialize start time
         If My.Settings.LogFile <> "" Then
@@ -85,7 +85,7 @@ Partial Public Class Form1
         TextRU1Return.Text = ""
         TextRU2Return.Text = ""
 
-        DomainUpDown1.Text = SIMPeriodDivider
+        DomainPeriodDivider.Text = SIMPeriodDivider
         DomainBrightness.Text = My.Settings.Brightness
         chkCOMAuto.Checked = My.Settings.COMAuto
         My.Settings.Save()
@@ -155,8 +155,8 @@ Partial Public Class Form1
         My.Settings.Save()
     End Sub
 
-    Private Sub DomainUpDown1_SelectedItemChanged(sender As Object, e As EventArgs) Handles DomainUpDown1.SelectedItemChanged
-        SIMPeriodDivider = CInt(DomainUpDown1.Text)
+    Private Sub DomainPeriodDivider_SelectedItemChanged(sender As Object, e As EventArgs) Handles DomainPeriodDivider.SelectedItemChanged
+        SIMPeriodDivider = CInt(DomainPeriodDivider.Text)
         My.Settings.SIMPeriodDivider = SIMPeriodDivider
         My.Settings.Save()
     End Sub

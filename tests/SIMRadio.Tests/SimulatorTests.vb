@@ -99,11 +99,11 @@ Public Class SimulatorTests
         form.chkCOMAuto.Checked = True
         ' Under Mono only a change of the selected item raises SelectedItemChanged, as the user's arrows do.
         form.DomainBrightness.SelectedIndex = form.DomainBrightness.Items.IndexOf("9")
-        form.DomainUpDown1.SelectedIndex = form.DomainUpDown1.Items.IndexOf("5")
+        form.DomainPeriodDivider.SelectedIndex = form.DomainPeriodDivider.Items.IndexOf("5")
         form.Close()
         form = NewForm()
         Assert.True(form.chkCOMAuto.Checked)
         Assert.Equal("9", form.DomainBrightness.Text)
-        Assert.Equal("5", form.DomainUpDown1.Text)
+        Assert.Equal("5", form.DomainPeriodDivider.Text)
     End Sub
 End Class
