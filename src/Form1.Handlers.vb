@@ -65,7 +65,7 @@ Partial Public Class Form1
                 chkAvionicsMaster.Checked = AvionicsMaster
                 chkAvionicsCkt.Checked = CircuitAvionicsOn
                 ' The display keeps six characters: 118.125 gives "118.125" and then shows
-                ' "118.12". The serial send at 156 uses the full string.
+                ' "118.12". The serial send below uses the full string.
                 TextCOM1A.Text = Mid(com1a, 1, 6)
                 TextCOM1S.Text = Mid(com1s, 1, 6)
                 TextCOM2A.Text = Mid(com2a, 1, 6)
